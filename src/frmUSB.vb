@@ -184,7 +184,7 @@ Public Class frmUSB
             Ts3.Text = "Default Msg"
         Else
             new_msg = usr_msg(msg_select)
-            Ts3.Text = "Message " & (msg_select - 1)
+            Ts3.Text = "Message " & msg_select
         End If
         TestLen = Len(new_msg)
         msg_en = 0

@@ -14,7 +14,12 @@ Public MustInherit Class Board
         Environment.SetEnvironmentVariable("MCHID_BOARD", BoardFile)
     End Sub
 
+    ' Saves m0 to m9 in the slots, time off, and opens the window with the board plugged in or not.
     Protected Sub Open(ByVal plugged As Boolean)
+        For i As Integer = 0 To 9
+            Matrix_Display.My.Settings("usr" & i) = "m" & i
+        Next
+        Matrix_Display.My.Settings.time_en = 0
         IO.File.Delete(BoardFile)
         If plugged Then IO.File.WriteAllText(BoardFile, "")
         frm = New frmUSB
@@ -38,8 +43,24 @@ Public MustInherit Class Board
         Return True
     End Function
 
+    ' Runs the action, waits for the message box it brings, closes it and returns its caption.
+    Protected Function MsgBoxCaption(ByVal action As Action) As String
+        Dim caption As String = Nothing
+        Dim closer As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms
+                                        If box IsNot frm Then caption = box.Text : box.Close() : Exit For
+                                    Next
+                                End Sub
+        action()
+        WaitFor(Function() caption IsNot Nothing)
+        closer.Dispose()
+        Return caption
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        If frm IsNot Nothing Then frm.Close()
+        ' Mono closes no disabled form.
+        If frm IsNot Nothing Then frm.Enabled = True : frm.Close()
         IO.File.Delete(BoardFile)
     End Sub
 End Class
