@@ -69,8 +69,6 @@ Public Class frmUSB
     End Sub
 
     Public Sub OnChanged()
-        Dim pHandle As Integer
-        pHandle = HIDDLLInterface.hidGetHandle(VendorID, ProductID)
         ' Read notification is switched back on after every device change so that OnRead keeps
         ' firing.
         HIDDLLInterface.hidSetReadNotify(HIDDLLInterface.hidGetHandle(VendorID, ProductID), True)
