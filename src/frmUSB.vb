@@ -13,11 +13,11 @@ Public Class frmUSB
     Private thisTime As Date
     Private msg_select As Integer = 0
     Private msg_en As Integer = 0
+    Private msg_hlt As Byte = 1
+    Private msg_save As Byte = 0
     ''' <summary>
     ''' msg_set holds 0 to cycle the saved messages, 1 to send msg_test and 2 to send msg_def.
     ''' </summary>
-    Private msg_hlt As Byte = 1
-    Private msg_save As Byte = 0
     Private msg_set As Byte = 0
     Private msg_max As Byte = 10
     Private defalt As Byte = 0
